@@ -34,8 +34,9 @@ Public Class IniFile
 	''' 値を取得する。セクションまたはキーがない場合は既定値を返す。
 	''' </summary>
 	Public Function GetString(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+		Dim keys As Dictionary(Of String, String) = Nothing
 		Dim value As String = Nothing
-		If m_sections.ContainsKey(section) AndAlso m_sections(section).TryGetValue(key, value) Then
+		If m_sections.TryGetValue(section, keys) AndAlso keys.TryGetValue(key, value) Then
 			Return value
 		End If
 		Return defaultValue
