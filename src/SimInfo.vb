@@ -49,8 +49,8 @@ Public Class SimInfo
 
 		Try
 
-			' The tool starts with the simulator folder as its working directory. Any
-			' exception while starting maps to False.
+			' The tool starts with the simulator folder as its working directory. A missing
+			' executable or any exception while starting maps to False.
 			Dim execPath As String = System.IO.Path.Combine(m_dir, "FZ-CoreRA.exe")
 
 			If IO.File.Exists(execPath) Then
@@ -58,8 +58,10 @@ Public Class SimInfo
 				Dim stInfo As New ProcessStartInfo
 				stInfo.FileName = execPath
 				stInfo.WorkingDirectory = m_dir
-				Dim proc As Process = Process.Start(stInfo)
-
+				Using proc As Process = Process.Start(stInfo)
+				End Using
+			Else
+				Return False
 			End If
 
 		Catch ex As Exception
@@ -86,8 +88,10 @@ Public Class SimInfo
 				Dim stInfo As New ProcessStartInfo
 				stInfo.FileName = execPath
 				stInfo.WorkingDirectory = m_dir
-				Dim proc As Process = Process.Start(stInfo)
-
+				Using proc As Process = Process.Start(stInfo)
+				End Using
+			Else
+				Return False
 			End If
 
 		Catch ex As Exception
@@ -114,9 +118,9 @@ Public Class SimInfo
 				Dim stInfo As New ProcessStartInfo
 				stInfo.FileName = execPath
 				stInfo.WorkingDirectory = m_dir
-				Dim proc As Process = Process.Start(stInfo)
+				Using proc As Process = Process.Start(stInfo)
+				End Using
 			Else
-				' Unlike the other two Run methods, a missing executable here returns False.
 				' The presenter checks SupportCompareTool before calling.
 				Return False
 			End If

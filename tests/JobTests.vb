@@ -43,6 +43,17 @@ Public Class JobTests
 		Assert.Equal(tool & " " & m_old, IO.File.ReadAllText(log).Trim())
 	End Sub
 
+	<Theory>
+	<InlineData(MainFormPresenter.TABPAGE.SIM, "FZ-CoreRA.exe")>
+	<InlineData(MainFormPresenter.TABPAGE.REMOTE, "FZ-RemoteOperator.exe")>
+	Public Sub RunFailsAndKeepsTheWindowWhereTheToolIsMissing(ByVal page As MainFormPresenter.TABPAGE, ByVal tool As String)
+		IO.File.Delete(IO.Path.Combine(m_old, tool))
+		Dim p As New MainFormPresenter(StartModel("[Simulator]", "Dir=" & m_install, "Version=" & m_old))
+		p.SelectedPage = page
+		Assert.False(p.Run())
+		Assert.False(p.View.IsDisposed)
+	End Sub
+
 	<Fact>
 	Public Sub TheBatchManagementToolIsRefusedWhereItIsMissing()
 		Dim m As Model = StartModel("[Simulator]", "Dir=" & m_install, "Version=" & m_new)
