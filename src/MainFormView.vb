@@ -17,20 +17,20 @@ Public Class MainFormView
 
 
     ''' <summary>
-    ''' The type argument is a bit mask, so one call can refresh several areas. For example, 5 (1 +
-    ''' 4) refreshes the main view and the tool view. Bits not tested here, such as 8, are ignored.
+    ''' The type argument is a bit mask of UPDATE_TYPE values, so one call can refresh several areas.
+    ''' For example, MAIN Or TOOL refreshes the main view and the tool view. Other bits are ignored.
     ''' </summary>
     Public Overrides Sub OnUpdate(ByVal sender As Object, ByVal type As Integer)
-        If (1 And type) <> 0 Then
+        If (MainFormPresenter.UPDATE_TYPE.MAIN And type) <> 0 Then
             Me.UpdateMainView
         End If
-        If (2 And type) <> 0 Then
+        If (MainFormPresenter.UPDATE_TYPE.SETTING And type) <> 0 Then
             Me.UpdateSettingView
         End If
-        If (4 And type) <> 0 Then
+        If (MainFormPresenter.UPDATE_TYPE.TOOL And type) <> 0 Then
             Me.UpdateToolView
         End If
-        If (16 And type) <> 0 Then
+        If (MainFormPresenter.UPDATE_TYPE.LABEL And type) <> 0 Then
             Me.UpdateLabel
         End If
     End Sub
