@@ -12,7 +12,7 @@ Public Class Model
 	Private m_installedVersions As New List(Of SimInfo)
 	Private m_selectedVersion As SimInfo = Nothing
 	Private m_controllerType As String = DEF_CONTROLLERTYPE
-	Private m_simulatorDirecory As String = DEF_SIMDIR
+	Private m_simulatorDirectory As String = DEF_SIMDIR
 
 	Public Sub New()
 
@@ -61,12 +61,12 @@ Public Class Model
 		MessageManager.SetLanguage(m_setting.GetString("Setting", "Launguage", "Japanese"))
 		m_controllerType = m_setting.GetString("Simulator", "ControllerType", DEF_CONTROLLERTYPE)
 		' ControllerType and Dir are only read here. Save never writes them.
-		m_simulatorDirecory = m_setting.GetString("Simulator", "Dir", DEF_SIMDIR)
+		m_simulatorDirectory = m_setting.GetString("Simulator", "Dir", DEF_SIMDIR)
 
 		' The first folder found becomes the default selection. When none is found, the
 		' selection keeps its earlier value (Nothing on first load).
 		m_installedVersions.Clear()
-		m_installedVersions.AddRange(GetInstalledSimulatorVersions(m_simulatorDirecory))
+		m_installedVersions.AddRange(GetInstalledSimulatorVersions(m_simulatorDirectory))
 		If 0 < m_installedVersions.Count Then
 			m_selectedVersion = m_installedVersions.Item(0)
 		End If
