@@ -22,16 +22,16 @@ Public Class MainFormView
     ''' </summary>
     Public Overrides Sub OnUpdate(ByVal sender As Object, ByVal type As Integer)
         If (MainFormPresenter.UPDATE_TYPE.MAIN And type) <> 0 Then
-            Me.UpdateMainView
+            Me.UpdateMainView()
         End If
         If (MainFormPresenter.UPDATE_TYPE.SETTING And type) <> 0 Then
-            Me.UpdateSettingView
+            Me.UpdateSettingView()
         End If
         If (MainFormPresenter.UPDATE_TYPE.TOOL And type) <> 0 Then
-            Me.UpdateToolView
+            Me.UpdateToolView()
         End If
         If (MainFormPresenter.UPDATE_TYPE.LABEL And type) <> 0 Then
-            Me.UpdateLabel
+            Me.UpdateLabel()
         End If
     End Sub
 
@@ -148,12 +148,12 @@ Public Class MainFormView
 
     Private Sub cmbLanguage_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbLanguage.SelectedIndexChanged
         If Me.IsSuspend Then Return
-        Me.Presenter.Language() = CType(Me.cmbLanguage.SelectedItem, String)
+        Me.Presenter.Language = CType(Me.cmbLanguage.SelectedItem, String)
     End Sub
 
     Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs) Handles btnClose.Click
         If Me.IsSuspend Then Return
-        Me.Presenter.Close
+        Me.Presenter.Close()
     End Sub
 
     Private Sub cmbVersion_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbVersion.SelectedIndexChanged
@@ -165,12 +165,12 @@ Public Class MainFormView
 
     Private Sub btnRun_Click(sender As System.Object, e As System.EventArgs) Handles btnRun.Click
         If Me.IsSuspend Then Return
-        Me.Presenter.Run
+        Me.Presenter.Run()
     End Sub
 
     Private Sub btnFileSelect_Click(sender As System.Object, e As System.EventArgs) Handles btnFileSelect.Click
         If Me.IsSuspend Then Return
-        Me.Presenter.GetVersionFromSetting
+        Me.Presenter.GetVersionFromSetting()
     End Sub
 
     ''' <summary>

@@ -39,7 +39,7 @@ Public Class ProjectInfo
 	End Function
 
 	''' <summary>
-	''' コントラコンストラクタ
+	''' コンストラクタ
 	''' </summary>
 	''' <param name="path">プロジェクトフォルダパス</param>
 	''' <remarks></remarks>
